@@ -74,6 +74,7 @@ L1:
         AddToINI("COMPORT", "Baudrate", Format(int_PC_ComBaudrate, ""), sINIFile)
         AddToINI("COMPORT", "Parity", Format(int_PC_ComParity, ""), sINIFile)
         AddToINI("COMPORT", "Databits", Format(int_PC_ComDataBits, ""), sINIFile)
+        AddToINI("COMPORT", "Stopbits", Format(int_PC_ComStopBits, ""), sINIFile)
         AddToINI("COMPORT", "Byte_delay", Format(int_PC_ByteDelay, ""), sINIFile)
         AddToINI("COMPORT", "Datagram_delay", Format(int_PC_DatagramDelay, ""), sINIFile)
 
