@@ -9,6 +9,8 @@ Friend Module Ui
     Public ReadOnly Messages As New List(Of String)
     ' The answer given to a Yes/No question; an OK box is simply closed.
     Public Answer As DialogResult = DialogResult.Yes
+    ' Runs while a message box is open, before it is answered.
+    Public WhileOpen As Action
 
     Public ReadOnly Property Forms As PelbeTra.My.MyProject.MyForms
         Get
@@ -29,6 +31,7 @@ Friend Module Ui
         Work.Add(Sub()
                      Messages.Clear()
                      Answer = DialogResult.Yes
+                     WhileOpen = Nothing
                      Try
                          body()
                      Catch ex As Exception
@@ -61,6 +64,7 @@ Friend Module Ui
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Messages.Add(f.Text & ": " & CStr(Field(f, "msgbox_text")))
+                If WhileOpen IsNot Nothing Then WhileOpen()
                 f.DialogResult = If(CType(Field(f, "msgbox_buttons"), MessageBoxButtons) = MessageBoxButtons.YesNo, Answer, DialogResult.OK)
             End If
         Next

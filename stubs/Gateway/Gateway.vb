@@ -58,7 +58,13 @@ Module Gateway
         Dim frame As New List(Of Byte)
         Dim inFrame As Boolean = False
         Do
-            Dim b As Integer = input.ReadByte()
+            Dim b As Integer
+            Try
+                b = input.ReadByte()
+            Catch ex As IO.IOException
+                b = -1
+            End Try
+            ' The other end is gone.
             If b < 0 Then Exit Do
             SyncLock Bus
                 If b = ENQ Then
