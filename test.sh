@@ -11,6 +11,10 @@ if [ -z "$DISPLAY" ]; then
   sleep 1
 fi
 packages=$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: *//')
+log=$(mktemp)
+rc=0
 MONO_IOMAP=all mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-  tests/bin/Debug/net48/PelbeTra.Tests.dll -noappdomain -parallel none | tee /dev/stderr |
-  awk '/Total:/ { gsub(",", ""); print "tests: " $3 - $5 - $7 - $9 " passed, " $5 + $7 " failed" }'
+  tests/bin/Debug/net48/PelbeTra.Tests.dll -noappdomain -parallel none | tee "$log" || rc=$?
+awk '/Total:/ { gsub(",", ""); print "tests: " $3 - $5 - $7 - $9 " passed, " $5 + $7 " failed" }' "$log"
+rm -f "$log"
+exit $rc

@@ -1,7 +1,7 @@
 Public Class frm_DaliTester
     Public myCaller As Form
     Private str_Commands() As String = {"000 Off", "001 Up", "002 Down", "003 Step Up", "004  Step down", "005 Recall max level", _
-                                        "006 Recall min level", " 007 Step down and off", "008 On and step up", "016 Go to scene 0", _
+                                        "006 Recall min level", "007 Step down and off", "008 On and step up", "016 Go to scene 0", _
                                         "017 Go to scene 1", "018 Go to scene 2", "019 Go to scene 3", "020 Go to scene 4", "021 Go to scene 5", _
                                         "022 Go to scene 6", "023 Go to scene 7", "024 Go to scene 8", "025 Go to scene 9", "026 Go to scene 10", _
                                         "027 Go to scene 11", "028 Go to scene 12", "029 Go to scene 13", "030 Go to scene 14", "031 Go to scene 15", _

@@ -1,8 +1,10 @@
 ' Stand-in for the Dali Gateway, the device on the serial port that PelbeTra commissions. It is
 ' not the gateway's firmware: it speaks the protocol as the program uses it, on its end of a
 ' pseudo-terminal pair made by socat (the other end is COM1 in the program's folder), over a
-' simulated DALI bus. Each change of state is written to standard output; a line on standard
-' input changes the bus: "add N", "remove N".
+' simulated DALI bus. Each change of state is written to standard output. A line on standard
+' input changes the bus: "add N" (a second ballast at N answers queries with N's first one, a
+' collision), "remove N", "fail N" (a lamp failure); or, in telegram mode, sends a telegram:
+' "telegram G A L" (SyriLor group, address and level), "eot" (ends the mode).
 '
 '   mono Gateway.exe [--port GW] [--build 12] [short address ...]
 Module Gateway
@@ -10,11 +12,19 @@ Module Gateway
     Private Const STX As Byte = 2, ETX As Byte = 3, EOT As Byte = 4, ENQ As Byte = 5, ACK As Byte = 6
 
     Private Class Ballast
+        Public Address As Integer
         Public Level As Integer = 254
+        Public Min As Integer = 1
+        Public Max As Integer = 254
+        Public FadeTime As Integer = 0
+        Public FadeRate As Integer = 7
+        Public LampFailure As Boolean
+        Public Dtr As Integer
+        Public Groups As Integer
     End Class
 
-    ' The simulated DALI bus: its ballasts by short address.
-    Private ReadOnly Bus As New SortedDictionary(Of Integer, Ballast)
+    ' The simulated DALI bus.
+    Private ReadOnly Bus As New List(Of Ballast)
 
     ' The gateway's own tables.
     Private ReadOnly Known(63) As Boolean
@@ -30,6 +40,7 @@ Module Gateway
     Private Const Firmware As Integer = 3
 
     Private Output As IO.FileStream
+    Private TelegramMode As Boolean
 
     Sub Main(ByVal args() As String)
         Dim path As String = "GW"
@@ -43,7 +54,7 @@ Module Gateway
                     i += 1
                     Build = CInt(args(i))
                 Case Else
-                    Bus(CInt(args(i))) = New Ballast()
+                    Bus.Add(New Ballast With {.Address = CInt(args(i))})
             End Select
             i += 1
         Loop
@@ -53,7 +64,7 @@ Module Gateway
         Dim commands As New Threading.Thread(AddressOf ReadCommands)
         commands.IsBackground = True
         commands.Start()
-        Say("gateway build " & Build & "." & Firmware & " on " & path & ", bus: " & String.Join(" ", Bus.Keys))
+        Say("gateway build " & Build & "." & Firmware & " on " & path & ", bus: " & String.Join(" ", Bus.Select(Function(b) b.Address)))
 
         Dim frame As New List(Of Byte)
         Dim inFrame As Boolean = False
@@ -67,7 +78,10 @@ Module Gateway
             ' The other end is gone.
             If b < 0 Then Exit Do
             SyncLock Bus
-                If b = ENQ Then
+                If b = EOT And TelegramMode Then
+                    TelegramMode = False
+                    Say("telegram mode off")
+                ElseIf b = ENQ Then
                     Send(ACK)
                 ElseIf b = STX Then
                     frame.Clear()
@@ -87,17 +101,32 @@ Module Gateway
             Dim line As String = Console.ReadLine()
             If line Is Nothing Then Exit Sub
             Dim words() As String = line.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-            If words.Length < 2 Then Continue Do
-            Dim n As Integer = CInt(words(1))
+            If words.Length = 0 Then Continue Do
             SyncLock Bus
-                Select Case words(0)
-                    Case "add"
-                        Bus(n) = New Ballast()
-                        Say("bus: ballast " & n & " added")
-                    Case "remove"
-                        Bus.Remove(n)
-                        Say("bus: ballast " & n & " removed")
-                End Select
+                Try
+                    Dim n() As Integer = words.Skip(1).Select(Function(w) CInt(w)).ToArray()
+                    Select Case words(0)
+                        Case "add"
+                            Bus.Add(New Ballast With {.Address = n(0)})
+                            Say("bus: ballast " & n(0) & " added")
+                        Case "remove"
+                            Bus.Remove(Bus.FirstOrDefault(Function(b) b.Address = n(0)))
+                            Say("bus: ballast " & n(0) & " removed")
+                        Case "fail"
+                            For Each b As Ballast In Bus.Where(Function(x) x.Address = n(0))
+                                b.LampFailure = True
+                            Next
+                            Say("bus: ballast " & n(0) & " lamp failure")
+                        Case "telegram"
+                            If TelegramMode Then Send(STX, CByte(&H30 + n(0)), Hex2(n(1)), Hex2(n(2)), ETX)
+                        Case "eot"
+                            If TelegramMode Then Send(EOT)
+                            TelegramMode = False
+                            Say("telegram mode off")
+                    End Select
+                Catch ex As Exception
+                    Say("not understood: " & line)
+                End Try
             End SyncLock
         Loop
     End Sub
@@ -156,7 +185,7 @@ Module Gateway
             Case "I"c
                 SendData(True)
             Case "J"c, "K"c
-                For Each b As Integer In Bus.Keys
+                For b As Integer = 0 To 63
                     SetLevel(b, If(f(0) = AscW("J"c), 254, 0))
                 Next
                 Send(ACK)
@@ -178,6 +207,12 @@ Module Gateway
                 Next
                 Say("zones and links cleared")
                 SendData(True)
+            Case "O"c
+                DaliCommand(f(1) And 15, f(2) And 15, ByteAt(f, 3), ByteAt(f, 5))
+            Case "P"c
+                TelegramMode = True
+                Say("telegram mode on")
+                Send(ACK)
         End Select
     End Sub
 
@@ -185,10 +220,11 @@ Module Gateway
     ' dropped with their links.
     Private Sub Rescan()
         For b As Integer = 0 To 63
-            If Bus.ContainsKey(b) And Not Known(b) Then
+            Dim onBus As Boolean = Bus.Any(Function(x) x.Address = b)
+            If onBus And Not Known(b) Then
                 Known(b) = True
                 Say("ballast " & b & " found")
-            ElseIf Known(b) And Not Bus.ContainsKey(b) Then
+            ElseIf Known(b) And Not onBus Then
                 Known(b) = False
                 Linked(b) = False
                 Say("ballast " & b & " dropped")
@@ -196,11 +232,99 @@ Module Gateway
         Next
     End Sub
 
-    Private Sub SetLevel(ByVal b As Integer, ByVal level As Integer)
-        If Not Bus.ContainsKey(b) Then Exit Sub
-        Bus(b).Level = level
-        Say("ballast " & b & " level " & level)
+    ' A level as DALI sets it: 255 changes nothing, 0 is off, others are kept within min and max.
+    Private Sub SetLevel(ByVal address As Integer, ByVal level As Integer)
+        For Each b As Ballast In Bus.Where(Function(x) x.Address = address)
+            SetLevel(b, level)
+        Next
     End Sub
+
+    Private Sub SetLevel(ByVal b As Ballast, ByVal level As Integer)
+        If level = 255 Then Exit Sub
+        b.Level = If(level = 0, 0, Math.Min(Math.Max(level, b.Min), b.Max))
+        Say("ballast " & b.Address & " level " & b.Level)
+    End Sub
+
+    ' Command O: a DALI level (type 0), command (1) or extended command (2) to the ballasts that
+    ' the address type (0 broadcast, 1 group h, 2 short address h, 3 none) picks. The answer is
+    ' status 1 with the value when one ballast answers, 0 when none does, 2 when several collide.
+    Private Sub DaliCommand(ByVal type As Integer, ByVal addressing As Integer, ByVal h As Integer, ByVal l As Integer)
+        Dim picked As IEnumerable(Of Ballast) = Bus.Where(Function(b) addressing = 0 Or (addressing = 1 And (b.Groups >> h And 1) = 1) Or (addressing = 2 And b.Address = h))
+        Dim answers As New List(Of Integer)
+        If type = 2 Then
+            ' Extended commands go to every ballast; 257 (DTR) is the only one the bus models.
+            If h = 1 Then
+                For Each b As Ballast In Bus
+                    b.Dtr = l
+                    Say("ballast " & b.Address & " DTR " & l)
+                Next
+            End If
+        Else
+            For Each b As Ballast In picked.ToList()
+                If type = 0 Then
+                    SetLevel(b, l)
+                Else
+                    Dim answer As Integer = Command(b, l)
+                    If answer >= 0 Then answers.Add(answer)
+                End If
+            Next
+        End If
+        If answers.Count = 1 Then
+            Send(STX, CByte(&H31), Hex2(answers(0)), ETX)
+        Else
+            Send(STX, CByte(If(answers.Count = 0, &H30, &H32)), Hex2(0), ETX)
+        End If
+    End Sub
+
+    ' One ballast's part of a DALI command: the answer to a query, or -1 for none.
+    Private Function Command(ByVal b As Ballast, ByVal l As Integer) As Integer
+        Select Case l
+            Case 0
+                SetLevel(b, 0)
+            Case 5
+                SetLevel(b, b.Max)
+            Case 6
+                SetLevel(b, b.Min)
+            Case 42
+                b.Max = b.Dtr
+                Say("ballast " & b.Address & " max level " & b.Max)
+            Case 43
+                b.Min = b.Dtr
+                Say("ballast " & b.Address & " min level " & b.Min)
+            Case 46
+                b.FadeTime = b.Dtr And 15
+                Say("ballast " & b.Address & " fade time " & b.FadeTime)
+            Case 96 To 111
+                b.Groups = b.Groups Or (1 << (l - 96))
+                Say("ballast " & b.Address & " in group " & (l - 96))
+            Case 112 To 127
+                b.Groups = b.Groups And Not (1 << (l - 112))
+                Say("ballast " & b.Address & " out of group " & (l - 112))
+            Case 144
+                Return If(b.LampFailure, 2, 0) Or If(b.Level > 0, 4, 0)
+            Case 145
+                Return 255
+            Case 146
+                Return If(b.LampFailure, 255, -1)
+            Case 147
+                Return If(b.Level > 0, 255, -1)
+            Case 152
+                Return b.Dtr
+            Case 160
+                Return b.Level
+            Case 161
+                Return b.Max
+            Case 162
+                Return b.Min
+            Case 165
+                Return b.FadeTime * 16 + b.FadeRate
+            Case 192
+                Return b.Groups And 255
+            Case 193
+                Return b.Groups >> 8
+        End Select
+        Return -1
+    End Function
 
     ' The data frame (ballasts and zones) or the ballast frame (ballasts only).
     Private Sub SendData(ByVal withZones As Boolean)
