@@ -8,7 +8,11 @@ Friend Class Bench
     Private ReadOnly Lines As New List(Of String)
     Private Gateway As Diagnostics.Process
 
+    ' The program's settings, as it names them; each test starts without them.
+    Public Shared ReadOnly IniFile As String = Application.StartupPath & "\PelbeTra.ini"
+
     Public Sub New()
+        IO.File.Delete(IniFile)
         IO.Directory.CreateDirectory(Folder)
         Environment.CurrentDirectory = Folder
     End Sub

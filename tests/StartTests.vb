@@ -1,12 +1,6 @@
 ' Jobs 1, 21, 22 and 23: start, Comm. PC, Update COM poorten and About.
 Public Class StartTests
 
-    Private Shared ReadOnly IniFile As String = Application.StartupPath & "\PelbeTra.ini"
-
-    Public Sub New()
-        IO.File.Delete(IniFile)
-    End Sub
-
     <Fact>
     Public Sub StartOpensTheConfiguredPortAndKeepsTheGatewayButtonsHidden()
         Using bench As New Bench()
@@ -52,7 +46,7 @@ Public Class StartTests
                        Assert.True(settings.cmb_Stopbits.Enabled)
                        settings.cmb_Stopbits.SelectedIndex = 1
                        settings.btn_back.PerformClick()
-                       Assert.False(IO.File.Exists(IniFile))
+                       Assert.False(IO.File.Exists(Bench.IniFile))
                        Assert.True(main.Visible)
                        Assert.True(main.SerialPort1.IsOpen)
 
@@ -63,7 +57,7 @@ Public Class StartTests
                        settings.btn_Opslaan.PerformClick()
                        Assert.Equal("COM2", main.SerialPort1.PortName)
                        Assert.Equal(IO.Ports.StopBits.Two, main.SerialPort1.StopBits)
-                       Assert.Contains("Stopbits=1", IO.File.ReadAllLines(IniFile))
+                       Assert.Contains("Stopbits=1", IO.File.ReadAllLines(Bench.IniFile))
                        main.Close()
 
                        main = Ui.Forms.frm_Main
