@@ -50,8 +50,7 @@ Namespace Global.System.IO.Ports
         Public Sub Open()
             If IsOpen Then Throw New InvalidOperationException("The port is already open.")
             Dim path As String = IO.Path.GetFullPath(PortName)
-            _Writer = New FileStream(path, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
-            _Path = path
+            Dim writer As New FileStream(path, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
             SyncLock Readers
                 Dim r As Reader = Nothing
                 If Not Readers.TryGetValue(path, r) Then
@@ -64,6 +63,8 @@ Namespace Global.System.IO.Ports
                 End If
                 r.Owner = Me
             End SyncLock
+            _Writer = writer
+            _Path = path
         End Sub
 
         Public Sub Close()
