@@ -2,8 +2,8 @@
 ' not the gateway's firmware: it speaks the protocol as the program uses it, on its end of a
 ' pseudo-terminal pair made by socat (the other end is COM1 in the program's folder), over a
 ' simulated DALI bus. Each change of state is written to standard output. A line on standard
-' input changes the bus: "add N" (a second ballast at N answers queries with N's first one, a
-' collision), "remove N", "fail N" (a lamp failure); or, in telegram mode, sends a telegram:
+' input changes the bus: "add N" (a second ballast at N answers queries together with the first:
+' a collision), "remove N", "fail N" (a lamp failure); or, in telegram mode, sends a telegram:
 ' "telegram G A L" (SyriLor group, address and level), "eot" (ends the mode).
 '
 '   mono Gateway.exe [--port GW] [--build 12] [short address ...]
