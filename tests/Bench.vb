@@ -17,6 +17,14 @@ Friend Class Bench
         Environment.CurrentDirectory = Folder
     End Sub
 
+    ' Runs body on the form thread with a bench whose COM1 is linked.
+    Public Shared Sub Run(ByVal body As Action(Of Bench))
+        Using bench As New Bench()
+            bench.AddPort(1)
+            Ui.Run(Sub() body(bench))
+        End Using
+    End Sub
+
     ' Links a pseudo-terminal as COMn; its other end is linked as GWn.
     Public Sub AddPort(ByVal n As Integer)
         Start("socat", String.Format("pty,raw,echo=0,link=COM{0} pty,raw,echo=0,link=GW{0}", n))

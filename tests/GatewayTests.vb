@@ -29,16 +29,9 @@ Public Class GatewayTests
         Return list.Items.Cast(Of ListViewItem).Select(Function(item) item.SubItems(c).Text).ToArray()
     End Function
 
-    Private Shared Sub Run(ByVal body As Action(Of Bench))
-        Using bench As New Bench()
-            bench.AddPort(1)
-            Ui.Run(Sub() body(bench))
-        End Using
-    End Sub
-
     <Fact>
     Public Sub ConnectReadsTheGatewaysBallastsAndZones()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Commissioned(bench).Close()
                 Dim main = Connect(False)
                 Assert.Equal("Ver 12.3", main.lbl_GatewayVersion.Text)
@@ -53,7 +46,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub ConnectWithoutAGatewayOrWithAnotherBuildFails()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Connect(False)
                 Assert.Equal({"Fout: Dali Gateway niet gevonden !"}, Ui.Messages)
                 Assert.False(main.btn_AllOn.Visible)
@@ -72,7 +65,7 @@ Public Class GatewayTests
         For Each test In {Tuple.Create(stx & New String("0"c, 190) & etx, "verkeerd aantal karakters"),
                           Tuple.Create(stx & "A" & New String("0"c, 191) & etx, "verkeerde data karakters"),
                           Tuple.Create("0" & New String("0"c, 192) & etx, "verkeerde header karakters")}
-            Run(Sub(bench)
+            Bench.Run(Sub(bench)
                     bench.AnswerWith(test.Item1)
                     Dim main = Connect(False)
                     Assert.Contains(test.Item2, Ui.Messages.Single())
@@ -83,7 +76,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub SearchAddsNewBallastsAndDropsRemovedOnes()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 bench.StartGateway("3 5 17")
                 Dim main = Connect()
                 Assert.Equal({"3", "5", "17"}, Column(main.lstv_Ballasts, 1))
@@ -98,7 +91,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub FindAllAgainAsksThenDropsTheLinksButKeepsTheZones()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Commissioned(bench)
                 Ui.Answer = DialogResult.No
                 main.btn_RenewAllBallasts.PerformClick()
@@ -114,7 +107,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub LinkAndUnlinkTheSelectedBallast()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Commissioned(bench)
                 Assert.True(bench.Saw("ballast 5 zone 0"))
                 Assert.Equal({"0", "0", ""}, Column(main.lstv_Ballasts, 2))
@@ -127,7 +120,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub LinkUnlinkAndTestAskForWhatIsNotSelected()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 bench.StartGateway("3")
                 Dim main = Connect()
                 Ui.Messages.Clear()
@@ -154,7 +147,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub TestTheSelectedBallastAtTheChosenLevel()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 bench.StartGateway("3 5")
                 Dim main = Connect()
                 Ui.Click(main.lstv_Ballasts, 1)
@@ -168,7 +161,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub AddZonesTakeTheFirstFreeSlot()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 bench.StartGateway("3")
                 Dim main = Connect()
                 main.btn_ZoneADD.PerformClick()
@@ -184,7 +177,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub GiveTheSelectedZoneASyriLorGroupAndAddress()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Commissioned(bench)
                 main.cmb_EVVANEXGroup.SelectedIndex = 3
                 main.cmb_EVVANEXAddress.SelectedIndex = 26
@@ -198,7 +191,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub DeleteTheSelectedZoneAsksThenUnlinksItsBallasts()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Commissioned(bench)
                 Ui.Answer = DialogResult.No
                 main.btn_ZoneDelete.PerformClick()
@@ -215,7 +208,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub TestTheSelectedZoneAtTheChosenLevel()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Commissioned(bench)
                 main.cmb_Brightness.SelectedIndex = 10
                 main.btn_ZoneTest.PerformClick()
@@ -227,7 +220,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub TestASyriLorGroupAndAddress()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Commissioned(bench)
                 main.cmb_EVVANEXGroup.SelectedIndex = 3
                 main.cmb_EVVANEXAddress.SelectedIndex = 26
@@ -245,7 +238,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub AllOnAndAllOff()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 bench.StartGateway("3 5")
                 Dim main = Connect()
                 main.btn_AllOff.PerformClick()
@@ -259,7 +252,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub FactoryResetAsksThenClearsZonesAndLinks()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Commissioned(bench)
                 Ui.Answer = DialogResult.No
                 main.btn_DaliGatewayClear.PerformClick()
@@ -276,7 +269,7 @@ Public Class GatewayTests
 
     <Fact>
     Public Sub RightClickAZoneShowsOnlyItsBallastsWhileTheMessageIsOpen()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Commissioned(bench)
                 main.btn_ZoneADD.PerformClick()
                 Dim shown As String() = Nothing

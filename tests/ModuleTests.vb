@@ -13,13 +13,6 @@ Public Class ModuleTests
         Return main
     End Function
 
-    Private Shared Sub Run(ByVal body As Action(Of Bench))
-        Using bench As New Bench()
-            bench.AddPort(1)
-            Ui.Run(Sub() body(bench))
-        End Using
-    End Sub
-
     Private Shared Function IsOpen(ByVal name As String) As Boolean
         Return Application.OpenForms.Cast(Of Form).Any(Function(f) f.Name = name AndAlso f.Visible)
     End Function
@@ -30,7 +23,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub ReadSyriLorAddressFillsTheCombosFromATelegramAndEotClearsThem()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Connect(bench, "3")
                 main.btn_ReadEVVANEXAddress.PerformClick()
                 Assert.True(bench.Saw("telegram mode on"))
@@ -53,7 +46,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub BallastInfoReadsEveryBallastAndChangesAFadeTime()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Connect(bench, "3 5 17")
                 main.cmb_Brightness.SelectedIndex = 10
                 Ui.Click(main.lstv_Ballasts, 1)
@@ -86,7 +79,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub BallastInfoShowsACollisionAsError()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Connect(bench, "3 3").mnu_BallastInfo.PerformClick()
                 Dim info = Ui.Forms.frm_BallastInfo
                 info.btn_Read.PerformClick()
@@ -96,7 +89,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub MonitorShowsTelegramsUntilStoppedOrEndedByTheGateway()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Connect(bench, "3")
                 main.mnu_Monitor.PerformClick()
                 Dim monitor = Ui.Forms.frm_Monitor
@@ -124,7 +117,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub MonitorAndReadAddressDoNotStartWithoutAck()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 bench.AnswerWith(ChrW(21))
                 Dim main = Ui.Forms.frm_Main
                 main.Show()
@@ -145,7 +138,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub AWrongPasswordOpensNothing()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim main = Connect(bench, "3")
                 main.mnu_DaliTester.PerformClick()
                 Dim password = Ui.Forms.frm_Paswoord
@@ -172,7 +165,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub DaliTesterSendsLevelsCommandsAndExtendedCommands()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim tester = ModuleTests.Tester(Connect(bench, "3 5"))
                 tester.rb_Single.Checked = True
                 tester.cmb_ByteH.SelectedIndex = 3
@@ -211,7 +204,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub DaliTesterSendsNothingWithoutAddressOrLevel()
-        Run(Sub(bench)
+        Bench.Run(Sub(bench)
                 Dim tester = ModuleTests.Tester(Connect(bench, "3"))
                 Dim before = bench.Said.Length
                 tester.btn_Send.PerformClick()

@@ -185,7 +185,7 @@ Module Gateway
             Case "I"c
                 SendData(True)
             Case "J"c, "K"c
-                For b As Integer = 0 To 63
+                For Each b As Ballast In Bus
                     SetLevel(b, If(f(0) = AscW("J"c), 254, 0))
                 Next
                 Send(ACK)
