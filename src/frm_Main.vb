@@ -46,13 +46,13 @@ Public Class frm_Main
                 Result = 0
             Catch ex As Exception
                 idx = Err.Number
-                ' 8005 is taken as present but in use, and 8002 as absent. 0 (an exception with no
-                ' Err code) still counts the port as usable. Any other code leaves the flags
-                ' untouched and _Index at 32.
-                If idx = 8005 Then
+                ' A port refused to this program is taken as present but in use, and a port that
+                ' cannot be found as absent. 0 (an exception with no Err code) still counts the
+                ' port as usable. Any other error leaves the flags untouched and _Index at 32.
+                If TypeOf ex Is UnauthorizedAccessException Then
                     COMPorts(i)._Bestaat = True
                     COMPorts(i)._Bezet = True
-                ElseIf idx = 8002 Then
+                ElseIf TypeOf ex Is IO.IOException Then
                     COMPorts(i)._Bestaat = False
                     COMPorts(i)._Bezet = False
                 ElseIf idx = 0 Then
@@ -68,10 +68,18 @@ Public Class frm_Main
     End Function
 
     ''' <summary>
-    ''' Closing the port here stops further DataReceived calls into a closing form.
+    ''' Closing the port here stops further DataReceived calls into a closing form. Close waits for
+    ''' a running DataReceived, which may wait in Invoke for this thread, so the port is closed on
+    ''' another thread while this one goes on handling those calls.
     ''' </summary>
     Private Sub frm_Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If SerialPort1.IsOpen Then SerialPort1.Close()
+        If SerialPort1.IsOpen Then
+            Dim closer As New System.Threading.Thread(AddressOf SerialPort1.Close)
+            closer.Start()
+            Do While closer.IsAlive
+                Application.DoEvents()
+            Loop
+        End If
     End Sub
     ''' <summary>
     ''' Order matters: INI settings, then blank tables, then combo lists, then the list views that

@@ -151,7 +151,7 @@ Module mod_DaliGateway_Comm
         frm_Main.SerialPortWriteBytes(_TotalChars, byt_TxBuffer)
 
         ' Only the first received byte is awaited here. The rest of a data frame is awaited in
-        ' CheckDataFromDaliGateway.
+        ' CheckDataFromDaliGateway, which starts the timer again for it.
         Do Until (bln_TimeoutFlag) Or (lng_RxPointer <> 0)
             'Wacht tot timeout of tot er data ontvangen is.
             Application.DoEvents()
@@ -187,6 +187,8 @@ Module mod_DaliGateway_Comm
 
     Private Function CheckDataFromDaliGateway(ByVal _State As String, ByVal _Packetlength As Integer) As Boolean
 
+        ' The rest of the frame gets the time that the first byte left over.
+        frm_Main.tmr_Timeout.Enabled = True
         Do Until ((lng_RxPointer <> 0) AndAlso byt_RxBuffer(lng_RxPointer - 1) = &H3I) Or (bln_TimeoutFlag)
             Application.DoEvents()
         Loop
@@ -370,7 +372,7 @@ Module mod_DaliGateway_Comm
             Exit Function
         End If
 
-        If _popup = True Then
+        If _popup = True And WriteCommandToDaliGateway = True Then
             Dim dr_Result As DialogResult
 
             dr_Result = MessageBox.Show("Data overdracht geslaagd ", "Succes")
@@ -448,7 +450,8 @@ Module mod_DaliGateway_Comm
                     ' Afgehandeld door ReadAllData()
                 End If
             Case &H4EI 'N
-                ReadFromDaliGateway = CheckACKFromDaliGateway("Firmware opvragen")
+                ' Answered with STX, the build (2 characters), maybe the firmware (2), ETX.
+                ReadFromDaliGateway = CheckDataFromDaliGateway("Firmware opvragen", 0)
 
             Case &H4FI 'O
                 ' 5 characters = STX, status character, one response byte as two characters, ETX.

@@ -41,6 +41,7 @@ Public Class GatewayTests
                 Assert.Equal({"3", "5", "17"}, Column(main.lstv_Ballasts, 1))
                 Assert.Equal({"0", "0", ""}, Column(main.lstv_Ballasts, 2))
                 Assert.Equal({"0"}, Column(main.lstv_Zones, 1))
+                Assert.True(WriteCommandToDaliGateway(&H4E, False, 7000))
             End Sub)
     End Sub
 
@@ -64,14 +65,33 @@ Public Class GatewayTests
         Dim stx = ChrW(2), etx = ChrW(3)
         For Each test In {Tuple.Create(stx & New String("0"c, 190) & etx, "verkeerd aantal karakters"),
                           Tuple.Create(stx & "A" & New String("0"c, 191) & etx, "verkeerde data karakters"),
-                          Tuple.Create("0" & New String("0"c, 192) & etx, "verkeerde header karakters")}
+                          Tuple.Create("0" & New String("0"c, 192) & etx, "verkeerde header karakters"),
+                          Tuple.Create(stx & "00", "verkeerde header karakters")}
             Bench.Run(Sub(bench)
                     bench.AnswerWith(test.Item1)
-                    Dim main = Connect(False)
-                    Assert.Contains(test.Item2, Ui.Messages.Single())
-                    Assert.False(main.btn_AllOn.Visible)
+                    ' A frame that stops halfway must end by the command's timeout, not hang.
+                    Dim hung = False
+                    Using watchdog As New Threading.Timer(Sub()
+                                                              hung = True
+                                                              bln_TimeoutFlag = True
+                                                          End Sub, Nothing, 30000, Threading.Timeout.Infinite)
+                        Dim main = Connect(False)
+                        Assert.Contains(test.Item2, Ui.Messages.Single())
+                        Assert.False(main.btn_AllOn.Visible)
+                    End Using
+                    Assert.False(hung)
                 End Sub)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub ARefusedCommandShowsNoSuccess()
+        Bench.Run(Sub(bench)
+                bench.AnswerWith(ChrW(21))
+                Ui.Forms.frm_Main.Show()
+                WriteCommandToDaliGateway(&H4A, True, 3000)
+                Assert.Equal({"Fout: Dali Gateway Alles AAN fout -> Geen ACK maar <021>"}, Ui.Messages)
+            End Sub)
     End Sub
 
     <Fact>
