@@ -24,7 +24,7 @@ Public Class frm_BallastInfo
     Private Const _DCMD_QueryFadeTime As Integer = &HA5
     Private Const _DCMD_DTR As Integer = &H1
 
-    Private Sub btn_Send_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Read.Click
+    Private Sub btn_Read_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Read.Click
 
         Dim Teller As Integer
         Dim ix As Integer
@@ -142,7 +142,7 @@ Public Class frm_BallastInfo
 
     End Sub
 
-    Private Sub lstv_BallastInfoClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstv_BallastInfo.MouseClick
+    Private Sub lstv_BallastInfo_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstv_BallastInfo.MouseClick
         Dim ix As Integer
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
@@ -197,7 +197,7 @@ Public Class frm_BallastInfo
 
     End Sub
 
-    Private Sub btn_Write_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Edit.Click
+    Private Sub btn_Edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Edit.Click
 
         If cmb_FadeTime.SelectedIndex = -1 Then
             MsgBox("Geen Fade time geselecteerd !", MsgBoxStyle.Exclamation)

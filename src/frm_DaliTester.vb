@@ -33,11 +33,7 @@ Public Class frm_DaliTester
     ''' </summary>
     Private str_ExtCmd_Labels() As String = {"", "Data", "", "", "", "", "Address", "Address", "Address", "Short address", "Short address", "", ""}
 
-    Private Sub frm_DaliTest(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-
-    End Sub
-
-    Private Sub frm_DaliTest(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed, Me.FormClosed
+    Private Sub frm_DaliTester_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' myCaller must be set by whoever opens this form, or closing it fails.
         myCaller.Show()
 

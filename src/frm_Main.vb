@@ -294,7 +294,7 @@ Public Class frm_Main
         End If
     End Sub
 
-    Private Sub VersionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles mnu_Versie.Click
+    Private Sub mnu_Versie_Click(sender As System.Object, e As System.EventArgs) Handles mnu_Versie.Click
         frm_About.Show()
         frm_About.myCaller = Me
         Me.Hide()
@@ -576,7 +576,7 @@ Public Class frm_Main
         End If
     End Sub
 
-    Private Sub btn_DaliMasterConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_DaliGatewayConnect.Click
+    Private Sub btn_DaliGatewayConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_DaliGatewayConnect.Click
         WriteCommandToDaliGateway(73, False, 7000)
     End Sub
 
@@ -667,7 +667,7 @@ Public Class frm_Main
         End If
     End Sub
 
-    Private Sub DaliTestToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_DaliTester.Click
+    Private Sub mnu_DaliTester_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_DaliTester.Click
         frm_Paswoord.myCaller = Me
         frm_Paswoord.Show()
         Me.Hide()
@@ -760,7 +760,7 @@ Public Class frm_Main
     ''' <summary>
     ''' Same port setup as at start-up. CheckCOMPorts closes the current port first.
     ''' </summary>
-    Private Sub COMPoortenInstellenToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UpdateCOMPoortenToolStripMenuItem.Click
+    Private Sub UpdateCOMPoortenToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UpdateCOMPoortenToolStripMenuItem.Click
         If CheckCOMPorts() = 0 Then
             frm_CommSettings.WindowState = FormWindowState.Minimized
             frm_CommSettings.Show()

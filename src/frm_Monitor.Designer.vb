@@ -26,7 +26,7 @@ Partial Class frm_Monitor
         Me.btn_Command = New System.Windows.Forms.Button()
         Me.txt_Data = New System.Windows.Forms.TextBox()
         Me.tmr_Timeout = New System.Windows.Forms.Timer(Me.components)
-        Me.Bbtn_Clear = New System.Windows.Forms.Button()
+        Me.btn_Clear = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'btn_Command
@@ -52,14 +52,14 @@ Partial Class frm_Monitor
         '
         Me.tmr_Timeout.Interval = 300000
         '
-        'Bbtn_Clear
+        'btn_Clear
         '
-        Me.Bbtn_Clear.Location = New System.Drawing.Point(12, 440)
-        Me.Bbtn_Clear.Name = "Bbtn_Clear"
-        Me.Bbtn_Clear.Size = New System.Drawing.Size(79, 48)
-        Me.Bbtn_Clear.TabIndex = 170
-        Me.Bbtn_Clear.Text = "Wis"
-        Me.Bbtn_Clear.UseVisualStyleBackColor = True
+        Me.btn_Clear.Location = New System.Drawing.Point(12, 440)
+        Me.btn_Clear.Name = "btn_Clear"
+        Me.btn_Clear.Size = New System.Drawing.Size(79, 48)
+        Me.btn_Clear.TabIndex = 170
+        Me.btn_Clear.Text = "Wis"
+        Me.btn_Clear.UseVisualStyleBackColor = True
         '
         'frm_Monitor
         '
@@ -69,7 +69,7 @@ Partial Class frm_Monitor
         Me.AutoScrollMargin = New System.Drawing.Size(20, 20)
         Me.BackColor = System.Drawing.Color.WhiteSmoke
         Me.ClientSize = New System.Drawing.Size(254, 512)
-        Me.Controls.Add(Me.Bbtn_Clear)
+        Me.Controls.Add(Me.btn_Clear)
         Me.Controls.Add(Me.txt_Data)
         Me.Controls.Add(Me.btn_Command)
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -85,5 +85,5 @@ Partial Class frm_Monitor
     Friend WithEvents btn_Command As System.Windows.Forms.Button
     Friend WithEvents txt_Data As System.Windows.Forms.TextBox
     Friend WithEvents tmr_Timeout As System.Windows.Forms.Timer
-    Friend WithEvents Bbtn_Clear As System.Windows.Forms.Button
+    Friend WithEvents btn_Clear As System.Windows.Forms.Button
 End Class

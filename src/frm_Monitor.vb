@@ -55,7 +55,7 @@ Public Class frm_Monitor
         MsgBox("Maximum monitortijd overschreden" & vbCrLf & " Start eventueel opnieuw.", MsgBoxStyle.Information, "Opgelet")
     End Sub
 
-    Private Sub Bbtn_Clear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bbtn_Clear.Click
+    Private Sub btn_Clear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Clear.Click
         txt_Data.Clear()
     End Sub
 End Class

@@ -105,7 +105,7 @@ Public Class ModuleTests
                 Assert.True(bench.Saw("telegram mode off"))
                 Assert.Equal("Start", monitor.btn_Command.Text)
                 Assert.False(monitor.tmr_Timeout.Enabled)
-                monitor.Bbtn_Clear.PerformClick()
+                monitor.btn_Clear.PerformClick()
                 Assert.Equal("", monitor.txt_Data.Text)
 
                 monitor.btn_Command.PerformClick()
