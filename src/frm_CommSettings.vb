@@ -6,7 +6,7 @@ Public Class frm_CommSettings
     Public Sub OpenCOMPort()
         ' Any failure, such as a port already in use or gone, shows a message through
         ' COMErrorReport and leaves the port closed. The method still returns normally.
-        On Error GoTo L1
+        On Error GoTo OpenFailed
         With frm_Main.SerialPort1
             If .IsOpen Then .Close()
             .ParityReplace = 59
@@ -32,12 +32,12 @@ Public Class frm_CommSettings
             .Open()
             .DiscardInBuffer()
         End With
-L0:
+OpenDone:
         Exit Sub
 
-L1:
+OpenFailed:
         COMErrorReport(Err.Number)
-        Resume L0
+        Resume OpenDone
     End Sub
 
     Sub COMErrorReport(ByVal _error As Long)

@@ -23,7 +23,7 @@ Public Class frm_Main
     ''' the port again afterwards.
     ''' </summary>
     Public Function CheckCOMPorts() As Integer
-        Dim idx As Integer
+        Dim ErrorNumber As Integer
         Dim i As Long
         Dim Index As Integer
         Dim Result As Integer
@@ -45,7 +45,7 @@ Public Class frm_Main
                 Index = Index + 1
                 Result = 0
             Catch ex As Exception
-                idx = Err.Number
+                ErrorNumber = Err.Number
                 ' A port refused to this program is taken as present but in use, and a port that
                 ' cannot be found as absent. 0 (an exception with no Err code) still counts the
                 ' port as usable. Any other error leaves the flags untouched and _Index at 32.
@@ -55,7 +55,7 @@ Public Class frm_Main
                 ElseIf TypeOf ex Is IO.IOException Then
                     COMPorts(i)._Bestaat = False
                     COMPorts(i)._Bezet = False
-                ElseIf idx = 0 Then
+                ElseIf ErrorNumber = 0 Then
                     COMPorts(i)._Bestaat = True
                     COMPorts(i)._Bezet = False
                     COMPorts(i)._Index = Index
@@ -177,15 +177,15 @@ Public Class frm_Main
     ''' </summary>
     Sub DoUpdate(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim index As Integer
-        Dim lCurrentValue As String
-        Dim checksum_ok As Boolean
+        Dim str_Line As String
+        Dim frame_ok As Boolean
 
         If bln_MonitorMode = False And bln_EVVANEXReadAddrMode = False Then
             'Normal mode
             byt_RxBuffer(lng_RxPointer) = ByteToRead
             lng_RxPointer = lng_RxPointer + 1
         Else
-            checksum_ok = False
+            frame_ok = False
             'bln_MonitorMode = True or  bln_EVVANEXReadAddrMode = True
             If ByteToRead = 4 Then
                 If bln_MonitorMode Then
@@ -247,21 +247,19 @@ Public Class frm_Main
                     End If
                 Case 6
                     If ByteToRead = 3 Then
-                        checksum_ok = True
+                        frame_ok = True
                     Else
                         lng_RxPointer = 0
                     End If
             End Select
-            ' Only means the closing 0x03 arrived after six valid bytes; no checksum byte is
-            ' computed.
-            If checksum_ok Then
+            If frame_ok Then
                 If bln_MonitorMode And Application.OpenForms.OfType(Of frm_Monitor)().Any() Then
                     ' Example line: "      3 -  26  -> 100 %".
-                    lCurrentValue = CStr(byt_EVVANEXGroupByte).PadLeft(7, " ") & " - "
-                    lCurrentValue = lCurrentValue & CStr(byt_EVVANEXAddressByte).PadLeft(3, " ") & "  -> "
-                    lCurrentValue = lCurrentValue & CStr(byt_EVVANEXLevelByte).PadLeft(3, " ") & " %"
+                    str_Line = CStr(byt_EVVANEXGroupByte).PadLeft(7, " ") & " - "
+                    str_Line = str_Line & CStr(byt_EVVANEXAddressByte).PadLeft(3, " ") & "  -> "
+                    str_Line = str_Line & CStr(byt_EVVANEXLevelByte).PadLeft(3, " ") & " %"
                     With frm_Monitor.txt_Data
-                        .Text = .Text & lCurrentValue & vbCrLf
+                        .Text = .Text & str_Line & vbCrLf
                         For index = 0 To 4
                             Application.DoEvents()
                         Next
@@ -601,26 +599,26 @@ Public Class frm_Main
     Private Sub btn_ZoneDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ZoneDelete.Click
         Dim index2 As Integer
         Dim Tekst As String
-        Dim Temp As Integer
-        Dim Temp2 As Byte
+        Dim ZoneSlot As Integer
+        Dim BallastSlot As Byte
         Tekst = String.Format("Wil je de zone en bijbehorend adres werkelijk verwijderen ?")
         Dim result As DialogResult = MessageBox.Show(Tekst, "Opgepast !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
         If result = DialogResult.Yes Then
             If ZoneSelection <> 255 Then
-                Temp = CInt(lstv_Zones.Items(ZoneSelection).SubItems(1).Text)
-                byt_Zone_EVVANEXGroup(Temp) = 255
-                byt_Zone_EVVANEXAddress(Temp) = 255
-                bln_ZoneExists(Temp) = False
-                bln_ZoneHasEVVANEXAddr(Temp) = False
+                ZoneSlot = CInt(lstv_Zones.Items(ZoneSelection).SubItems(1).Text)
+                byt_Zone_EVVANEXGroup(ZoneSlot) = 255
+                byt_Zone_EVVANEXAddress(ZoneSlot) = 255
+                bln_ZoneExists(ZoneSlot) = False
+                bln_ZoneHasEVVANEXAddr(ZoneSlot) = False
                 WriteCommandToDaliGateway(65, False, 30000)
                 LaadzoneInfo()
                 For index2 = 0 To lstv_Ballasts.Items.Count - 1
                     If lstv_Ballasts.Items(index2).SubItems(2).Text <> "" Then
-                        If CInt(lstv_Ballasts.Items(index2).SubItems(2).Text) = Temp Then
+                        If CInt(lstv_Ballasts.Items(index2).SubItems(2).Text) = ZoneSlot Then
                             ' Ballast slot number taken from column 1 of the row.
-                            Temp2 = lstv_Ballasts.Items(index2).SubItems(1).Text
-                            bln_BallastConn2Zone(Temp2) = False
-                            byt_Ballast_Zone(Temp2) = 255
+                            BallastSlot = lstv_Ballasts.Items(index2).SubItems(1).Text
+                            bln_BallastConn2Zone(BallastSlot) = False
+                            byt_Ballast_Zone(BallastSlot) = 255
                             BallastSelection = index2
                             WriteCommandToDaliGateway(71, False, 5000)
                         End If

@@ -8,7 +8,7 @@ Module mod_DaliGateway_Comm
         'Geeft ook zijn firmware versie.
         Dim MissingBuilds As String
         Dim MatchedBuild As Boolean
-        Dim int_GatewayBuild As Integer
+        Dim int_NeededBuild As Integer
         Dim int_TotalChars As Integer
 
         ''''Handshake
@@ -103,18 +103,18 @@ Module mod_DaliGateway_Comm
         'Controle op vereiste interfacebuild
         MatchedBuild = False
         ' Any one entry of int_NeedInterfaceBuild is enough to accept the gateway.
-        For Each int_GatewayBuild In int_NeedInterfaceBuild
-            If int_InterfaceBuild = int_GatewayBuild Then
+        For Each int_NeededBuild In int_NeedInterfaceBuild
+            If int_InterfaceBuild = int_NeededBuild Then
                 MatchedBuild = True
                 Exit For
             End If
         Next
 
         If MatchedBuild = False Then
-            For Each int_GatewayBuild In int_NeedInterfaceBuild
+            For Each int_NeededBuild In int_NeedInterfaceBuild
                 ' MissingBuilds starts as Nothing, which VB concatenates as an empty string. The
                 ' list keeps a trailing ", ".
-                MissingBuilds = MissingBuilds & int_GatewayBuild & ", "
+                MissingBuilds = MissingBuilds & int_NeededBuild & ", "
             Next
             MessageBox.Show("Fout van interface build (" & int_InterfaceBuild & ") in DaliGateway ! Vereist : " & MissingBuilds, "Fout", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             frm_Main.lbl_GatewayVersion.Visible = False
@@ -560,15 +560,15 @@ Module mod_DaliGateway_Comm
     ''' Reads the low byte first, then the high byte. For example, "3412" gives 3*16 + 4 + 1*4096 +
     ''' 2*256 = 4660.
     ''' </summary>
-    Private Sub GetWordFromRXBuffer(ByRef ptr As Integer, ByRef byt As Integer)
+    Private Sub GetWordFromRXBuffer(ByRef ptr As Integer, ByRef _word As Integer)
         'One Word is relaying through 4 low-weight byte characters
-        byt = 16 * (byt_RxBuffer(ptr) And &HFI)
+        _word = 16 * (byt_RxBuffer(ptr) And &HFI)
         ptr += 1
-        byt += (byt_RxBuffer(ptr) And &HFI)
+        _word += (byt_RxBuffer(ptr) And &HFI)
         ptr += 1
-        byt = byt + 4096 * (byt_RxBuffer(ptr) And &HFI)
+        _word = _word + 4096 * (byt_RxBuffer(ptr) And &HFI)
         ptr += 1
-        byt = byt + 256 * (byt_RxBuffer(ptr) And &HFI)
+        _word = _word + 256 * (byt_RxBuffer(ptr) And &HFI)
         ptr += 1
     End Sub
 
@@ -593,7 +593,7 @@ Module mod_DaliGateway_Comm
     ''' <summary>
     ''' Maps 'N', 'O' and 'E' to 0, 1 and 2. Any other value is left unchanged.
     ''' </summary>
-    Private Sub ASc2Parity(ByRef data As Integer)
+    Private Sub Asc2Parity(ByRef data As Integer)
         Select Case data
             Case Asc("N")
                 data = 0
