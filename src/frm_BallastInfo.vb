@@ -70,10 +70,8 @@ Public Class frm_BallastInfo
     Private Sub GetDaliInfo(ByVal _lvitem As ListViewItem, ByVal display As Integer)
 
         Dim i As Integer
-        Dim _Command As Integer
 
-        _Command = &H4F   '* Dali request
-        If (WriteCommandToDaliGateway(_Command, False, 5000) = True) Then
+        If (WriteCommandToDaliGateway(&H4F, False, 5000) = True) Then   '* Dali request
 
             If (int_DaliResponseStatus = 1) Then       'Request ok
                 Select Case display

@@ -59,7 +59,7 @@ OpenFailed:
         int_PC_ByteDelay = cmb_ByteDelay.SelectedIndex
         ' Saved as milliseconds: list position 3 stores 300. Load divides by 100 to get the
         ' position back.
-        int_PC_DatagramDelay = CInt(cmb_DatagramDelay.SelectedIndex) * 100
+        int_PC_DatagramDelay = cmb_DatagramDelay.SelectedIndex * 100
 
         ' Maps the list position back to a port number. If no entry matches, int_PC_ComPort keeps
         ' its previous value.

@@ -136,7 +136,7 @@ Public Class frm_Main
             frm_CommSettings.OpenCOMPort()
             frm_CommSettings.Close()
         Else
-            index = MsgBox("No COM ports found !", vbCritical + vbQuestion + vbSystemModal, "Fout !")
+            MsgBox("No COM ports found !", vbCritical + vbQuestion + vbSystemModal, "Fout !")
             SerialPort1.Close()
         End If
 
@@ -377,7 +377,7 @@ Public Class frm_Main
 
     Private Sub btn_RenewAllBallasts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_RenewAllBallasts.Click
         Dim Tekst As String
-        Tekst = String.Format("Alle bestaande ballasten en bijbehorende koppelingen naar zones worden verwijderd." + vbCrLf + "Alle zones met bijbehorende adressen blijven behouden" + vbCrLf + "Doorgaan ?")
+        Tekst = "Alle bestaande ballasten en bijbehorende koppelingen naar zones worden verwijderd." + vbCrLf + "Alle zones met bijbehorende adressen blijven behouden" + vbCrLf + "Doorgaan ?"
         If MessageBox.Show(Tekst, "Opgepast !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = vbYes Then
             WriteCommandToDaliGateway(68, False, 300000)
         End If
@@ -445,7 +445,6 @@ Public Class frm_Main
     ''' open, then restores the full list. That reload also clears BallastSelection.
     ''' </summary>
     Private Sub lstv_Zones_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstv_Zones.MouseClick
-        Dim result As DialogResult
         If e.Button = Windows.Forms.MouseButtons.Left Then
             If ZoneSelection < 16 Then
                 lstv_Zones.Items(ZoneSelection).ForeColor = Color.Black
@@ -477,7 +476,7 @@ Public Class frm_Main
             End If
 
             LaadBallastInfo(True)
-            result = MessageBox.Show("Gekoppelde ballasten op zone", "Filter", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Gekoppelde ballasten op zone", "Filter", MessageBoxButtons.OK, MessageBoxIcon.Information)
             LaadBallastInfo(False)
         End If
     End Sub
@@ -601,9 +600,8 @@ Public Class frm_Main
         Dim Tekst As String
         Dim ZoneSlot As Integer
         Dim BallastSlot As Byte
-        Tekst = String.Format("Wil je de zone en bijbehorend adres werkelijk verwijderen ?")
-        Dim result As DialogResult = MessageBox.Show(Tekst, "Opgepast !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
-        If result = DialogResult.Yes Then
+        Tekst = "Wil je de zone en bijbehorend adres werkelijk verwijderen ?"
+        If MessageBox.Show(Tekst, "Opgepast !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
             If ZoneSelection <> 255 Then
                 ZoneSlot = CInt(lstv_Zones.Items(ZoneSelection).SubItems(1).Text)
                 byt_Zone_EVVANEXGroup(ZoneSlot) = 255
@@ -657,7 +655,7 @@ Public Class frm_Main
     End Sub
     Private Sub btn_DaliGatewayClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_DaliGatewayClear.Click
         Dim Tekst As String
-        Tekst = String.Format("Dali gateway terugzetten naar fabrieksinstellingen ?")
+        Tekst = "Dali gateway terugzetten naar fabrieksinstellingen ?"
         If MessageBox.Show(Tekst, "Opgepast !", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = vbYes Then
             WriteCommandToDaliGateway(77, False, 7000)
             LaadzoneInfo()
@@ -668,7 +666,6 @@ Public Class frm_Main
     Private Sub mnu_DaliTester_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_DaliTester.Click
         frm_Paswoord.myCaller = Me
         frm_Paswoord.Show()
-        Me.Hide()
         Me.Hide()
     End Sub
     ''' <summary>

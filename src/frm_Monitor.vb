@@ -3,14 +3,10 @@ Public Class frm_Monitor
     Private BallastSelection As Integer
 
     Private Sub btn_Command_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Command.Click
-        Dim bln_Dummy As Boolean
-
         If bln_MonitorMode = False Then
-            bln_Dummy = WriteCommandToDaliGateway(&H50, False, 5000)
-
             ' The mode and timer change only when the gateway accepted the start command;
             ' otherwise the button stays at Start.
-            If bln_Dummy = True Then
+            If WriteCommandToDaliGateway(&H50, False, 5000) = True Then
                 btn_Command.Text = "Stop"
                 tmr_Timeout.Enabled = True
                 ' Setting Interval restarts the count. 1800000 ms is 30 minutes, replacing the

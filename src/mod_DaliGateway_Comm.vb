@@ -365,17 +365,13 @@ Module mod_DaliGateway_Comm
         If WriteCommandToDaliGateway = True Then
             WriteCommandToDaliGateway = ReadFromDaliGateway(byt_command)
         Else
-            Dim dr_Result As DialogResult
-
-            dr_Result = MessageBox.Show("Kijk de verbinding met Dali Gateway na. ", "Fout")
+            MessageBox.Show("Kijk de verbinding met Dali Gateway na. ", "Fout")
             ' The function value is already False from the failed transmit.
             Exit Function
         End If
 
         If _popup = True And WriteCommandToDaliGateway = True Then
-            Dim dr_Result As DialogResult
-
-            dr_Result = MessageBox.Show("Data overdracht geslaagd ", "Succes")
+            MessageBox.Show("Data overdracht geslaagd ", "Succes")
         End If
 
     End Function
@@ -384,7 +380,6 @@ Module mod_DaliGateway_Comm
         'Leest de Dali Gateway bij nadat daar een commando naar is verzonden.
 
         Dim ptr As Integer
-        Dim dr_Result As DialogResult
 
         ' A command without a case here returns False.
         Select Case byt_command
@@ -394,7 +389,7 @@ Module mod_DaliGateway_Comm
                 ReadFromDaliGateway = CheckACKFromDaliGateway("Testen Zone")
             Case &H43I 'C
                 If ReadAllData() = True Then
-                    dr_Result = MessageBox.Show("DaliGateway bijwerken succes.", "Succes")
+                    MessageBox.Show("DaliGateway bijwerken succes.", "Succes")
                     ReadFromDaliGateway = True
                 Else
                     ReadFromDaliGateway = False
@@ -402,7 +397,7 @@ Module mod_DaliGateway_Comm
                 End If
             Case &H44I 'D
                 If ReadAllBallasts() = True Then
-                    dr_Result = MessageBox.Show("DaliGateway vernieuwen succes.", "Succes")
+                    MessageBox.Show("DaliGateway vernieuwen succes.", "Succes")
                     ReadFromDaliGateway = True
                 Else
                     ReadFromDaliGateway = False
@@ -419,7 +414,7 @@ Module mod_DaliGateway_Comm
 
             Case &H49I 'I
                 If ReadAllData() = True Then
-                    dr_Result = MessageBox.Show("DaliGateway uitlezen succes.", "Succes")
+                    MessageBox.Show("DaliGateway uitlezen succes.", "Succes")
                     ' Only a successful 'I' enables the buttons. Its failure blanks the form like
                     ' a failed gateway check.
                     frm_Main.EnableButtons()
@@ -443,7 +438,7 @@ Module mod_DaliGateway_Comm
 
             Case &H4DI 'M
                 If ReadAllData() = True Then
-                    dr_Result = MessageBox.Show("DaliGateway fabrieksinstellingen geslaagd.", "Succes")
+                    MessageBox.Show("DaliGateway fabrieksinstellingen geslaagd.", "Succes")
                     ReadFromDaliGateway = True
                 Else
                     ReadFromDaliGateway = False
@@ -622,14 +617,10 @@ Module mod_DaliGateway_Comm
     End Function
 
     Private Function FalseTrue2Int(ByVal bln As Boolean) As Integer
-        Dim truevalue As Boolean
-
-        truevalue = True
-
         Select Case bln
             Case False
                 Return 0
-            Case truevalue
+            Case True
                 Return 1
             Case Else
                 Return 1
