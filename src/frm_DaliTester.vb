@@ -273,7 +273,7 @@ Public Class frm_DaliTester
 
         ' txt_Reply is only updated when this call returns True. Otherwise it keeps the previous
         ' reply.
-        If WriteCommandToDaliGateway(79, False, 5000L) Then
+        If WriteCommandToDaliGateway(79, False, 5000) Then
             ' Status 1 shows the device reply, 0 shows "----", and any other value shows "ERROR".
             If int_DaliResponseStatus = 1 Then
                 txt_Reply.Text = int_DaliResponse

@@ -12,7 +12,7 @@ Module mod_DaliGateway_Comm
         Dim int_TotalChars As Integer
 
         ''''Handshake
-        byt_TxBuffer(0) = &H5I      'ENQ-character
+        byt_TxBuffer(0) = &H5      'ENQ-character
 
         frm_Main.tmr_Timeout.Interval = 1000
         lng_Timeout = 5
@@ -40,15 +40,15 @@ Module mod_DaliGateway_Comm
         frm_Main.tmr_Timeout.Enabled = False
 
         ' After a timeout byte 0 is still 0, so no reply also ends up here.
-        If byt_RxBuffer(0) <> &H6I Then   'Geen ACK
+        If byt_RxBuffer(0) <> &H6 Then   'Geen ACK
             MessageBox.Show("Dali Gateway niet gevonden !", "Fout", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End If
 
         ''''Versie opvragen
-        byt_TxBuffer(0) = &H2I     'STX
-        byt_TxBuffer(1) = &H4EI    'N
-        byt_TxBuffer(2) = &H3I     'ETX
+        byt_TxBuffer(0) = &H2     'STX
+        byt_TxBuffer(1) = &H4E    'N
+        byt_TxBuffer(2) = &H3     'ETX
 
         int_TotalChars = 3
 
@@ -65,7 +65,7 @@ Module mod_DaliGateway_Comm
         frm_Main.SerialPortWriteBytes(int_TotalChars, byt_TxBuffer)
 
         Do
-            If (lng_RxPointer <> 0) AndAlso (byt_RxBuffer(lng_RxPointer - 1) = &H3I) Then Exit Do
+            If (lng_RxPointer <> 0) AndAlso (byt_RxBuffer(lng_RxPointer - 1) = &H3) Then Exit Do
             Application.DoEvents()
             If bln_TimeoutFlag Then
                 MessageBox.Show("Geen verbinding met Dali Gateway !", "Fout", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -77,7 +77,7 @@ Module mod_DaliGateway_Comm
         frm_Main.tmr_Timeout.Enabled = False
 
         If (lng_RxPointer <> 0) Then
-            If (byt_RxBuffer(lng_RxPointer - 1) <> &H3I) Or (byt_RxBuffer(0) <> &H2I) Then   'ACK met ETX, STX
+            If (byt_RxBuffer(lng_RxPointer - 1) <> &H3) Or (byt_RxBuffer(0) <> &H2) Then   'ACK met ETX, STX
                 MessageBox.Show("Dali Gateway firmware fout -> verkeerde header karakters !", "Fout", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 frm_Main.lbl_GatewayVersion.Visible = False
                 Return False
@@ -89,7 +89,7 @@ Module mod_DaliGateway_Comm
         ' The payload lies between STX (index 0) and ETX (index lng_RxPointer-1). Every payload
         ' character must be 0x30 to 0x3F, one nibble plus 48.
         For ptr = 1 To lng_RxPointer - 2
-            If (byt_RxBuffer(ptr) < &H30I) Or (byt_RxBuffer(ptr) > &H3FI) Then
+            If (byt_RxBuffer(ptr) < &H30) Or (byt_RxBuffer(ptr) > &H3F) Then
                 MessageBox.Show("Dali Gateway firmware fout !-> verkeerde data karakters", "Fout", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 frm_Main.lbl_GatewayVersion.Visible = False
                 Return False
@@ -173,7 +173,7 @@ Module mod_DaliGateway_Comm
 
     Private Function CheckACKFromDaliGateway(ByVal _State As String) As Boolean
 
-        If byt_RxBuffer(0) <> &H6I Then   'Geen ACK
+        If byt_RxBuffer(0) <> &H6 Then   'Geen ACK
             ' The received code is shown as three digits, e.g. 21 -> "021".
             MessageBox.Show("Dali Gateway " & _State & " fout -> Geen ACK maar <" & Format(byt_RxBuffer(0), "000") & ">", "Fout", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
@@ -189,7 +189,7 @@ Module mod_DaliGateway_Comm
 
         ' The rest of the frame gets the time that the first byte left over.
         frm_Main.tmr_Timeout.Enabled = True
-        Do Until ((lng_RxPointer <> 0) AndAlso byt_RxBuffer(lng_RxPointer - 1) = &H3I) Or (bln_TimeoutFlag)
+        Do Until ((lng_RxPointer <> 0) AndAlso byt_RxBuffer(lng_RxPointer - 1) = &H3) Or (bln_TimeoutFlag)
             Application.DoEvents()
         Loop
 
@@ -197,7 +197,7 @@ Module mod_DaliGateway_Comm
 
         ' The frame checks apply only when more than one byte arrived.
         If lng_RxPointer > 1 Then
-            If (byt_RxBuffer(lng_RxPointer - 1) <> &H3I) Or (byt_RxBuffer(0) <> &H2I) Then   'ETX, STX
+            If (byt_RxBuffer(lng_RxPointer - 1) <> &H3) Or (byt_RxBuffer(0) <> &H2) Then   'ETX, STX
                 MessageBox.Show("Dali Gateway " & _State & " fout -> verkeerde header karakters", "Fout", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
                 Return False
@@ -205,7 +205,7 @@ Module mod_DaliGateway_Comm
             End If
 
             For ptr As Int64 = 1 To lng_RxPointer - 2
-                If (byt_RxBuffer(ptr) < &H30I) Or (byt_RxBuffer(ptr) > &H3FI) Then
+                If (byt_RxBuffer(ptr) < &H30) Or (byt_RxBuffer(ptr) > &H3F) Then
                     MessageBox.Show("Dali Gateway " & _State & " fout -> verkeerde data karakters", "Fout", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
                     Return False
@@ -256,7 +256,7 @@ Module mod_DaliGateway_Comm
         End If
 
         ' Frame layout: STX at 0, command letter at 1, parameters from 2, then ETX.
-        byt_TxBuffer(0) = &H2I ' STX
+        byt_TxBuffer(0) = &H2 ' STX
         int_TotalChars = 2
 
         byt_TxBuffer(1) = byt_command ' Commando
@@ -265,7 +265,7 @@ Module mod_DaliGateway_Comm
         'Normale nummers met 2 cijfers zijn in twee elkaar aansluitende karakters gesplitst.
         Select Case byt_command
 
-            Case &H41I 'A : Zone wijzigen
+            Case &H41 'A : Zone wijzigen
                 Dim byt_Item As Byte
                 Dim byt_Group As Byte
                 Dim byt_Addressing As Byte
@@ -273,7 +273,7 @@ Module mod_DaliGateway_Comm
                 byt_Item = CByte(frm_Main.lstv_Zones.Items(frm_Main.ZoneSelection).SubItems(1).Text)
                 ' The zone number goes out as one character, 48 plus the number. Zones read back
                 ' in ReadAllData run 0 to 15, so this stays within '0' to '?'.
-                byt_TxBuffer(2) = 48I + byt_Item
+                byt_TxBuffer(2) = 48 + byt_Item
                 int_TotalChars += 1
 
                 ' The group byte uses the same bits that ReadAllData decodes: 0x80 means the zone
@@ -282,25 +282,25 @@ Module mod_DaliGateway_Comm
                 If Not bln_ZoneExists(byt_Item) Then
                     'Ongelijk commando geven
                     byt_Group = 0
-                    byt_Addressing = &H0I
+                    byt_Addressing = &H0
                 Else
                     If bln_ZoneHasEVVANEXAddr(byt_Item) Then
-                        byt_Group = byt_Zone_EVVANEXGroup(byt_Item) + 16 + &H80I
+                        byt_Group = byt_Zone_EVVANEXGroup(byt_Item) + 16 + &H80
                         byt_Addressing = byt_Zone_EVVANEXAddress(byt_Item)
                     Else
-                        byt_Group = &H80I
-                        byt_Addressing = &H0I
+                        byt_Group = &H80
+                        byt_Addressing = &H0
                     End If
                 End If
 
                 int_TotalChars = AddByteToTXBuffer(byt_Group, int_TotalChars)
                 int_TotalChars = AddByteToTXBuffer(byt_Addressing, int_TotalChars)
 
-            Case &H42I 'B
+            Case &H42 'B
                 Dim byt_Item As Byte
 
                 byt_Item = CByte(frm_Main.lstv_Zones.Items(frm_Main.ZoneSelection).SubItems(1).Text)
-                byt_TxBuffer(2) = 48I + byt_Item
+                byt_TxBuffer(2) = 48 + byt_Item
                 int_TotalChars += 1
 
                 ' Brightness index 0 to 20 maps to 0 to 254, e.g. 10 -> 127. The index must stay
@@ -309,56 +309,56 @@ Module mod_DaliGateway_Comm
 
             ' C, D, I, J, K, M, N, P and Q carry no parameters, so their frame is STX, letter,
             ' ETX.
-            Case &H43I 'C
-            Case &H44I 'D
+            Case &H43 'C
+            Case &H44 'D
 
-            Case &H45I 'E
+            Case &H45 'E
                 int_TotalChars = AddByteToTXBuffer(CByte(frm_Main.lstv_Ballasts.Items(frm_Main.BallastSelection).SubItems(1).Text), int_TotalChars)
                 int_TotalChars = AddByteToTXBuffer(frm_Main.cmb_Brightness.SelectedIndex * 254 / 20, int_TotalChars)
 
-            Case &H46I 'F
+            Case &H46 'F
                 Dim byt_Item As Byte
 
                 byt_Item = CByte(frm_Main.lstv_Zones.Items(frm_Main.ZoneSelection).SubItems(1).Text)
-                byt_TxBuffer(2) = 48I + byt_Item
+                byt_TxBuffer(2) = 48 + byt_Item
                 int_TotalChars += 1
                 int_TotalChars = AddByteToTXBuffer(CByte(frm_Main.lstv_Ballasts.Items(frm_Main.BallastSelection).SubItems(1).Text), int_TotalChars)
 
-            Case &H47I 'G
+            Case &H47 'G
                 int_TotalChars = AddByteToTXBuffer(CByte(frm_Main.lstv_Ballasts.Items(frm_Main.BallastSelection).SubItems(1).Text), int_TotalChars)
 
-            Case &H49I 'I
-            Case &H4AI 'J
-            Case &H4BI 'K
+            Case &H49 'I
+            Case &H4A 'J
+            Case &H4B 'K
 
-            Case &H4CI 'L Blogicx, sequentieel
+            Case &H4C 'L Blogicx, sequentieel
                 'Groep en adressering
                 byt = frm_Main.cmb_EVVANEXGroup.SelectedIndex
                 ' The group index is sent as one character, so it must be 0 to 15.
-                byt_TxBuffer(2) = 48I + byt ' Groepreeks
+                byt_TxBuffer(2) = 48 + byt ' Groepreeks
                 int_TotalChars += 1
                 int_TotalChars = AddByteToTXBuffer(frm_Main.cmb_EVVANEXAddress.SelectedIndex, int_TotalChars)
                 ' Vermogen
                 int_TotalChars = AddByteToTXBuffer(frm_Main.cmb_Brightness.SelectedIndex * 254 / 20, int_TotalChars)
 
-            Case &H4DI 'M
-            Case &H4EI 'N
+            Case &H4D 'M
+            Case &H4E 'N
 
-            Case &H4FI 'O = Dalitestcommand
+            Case &H4F 'O = Dalitestcommand
                 'Dalitest command
-                byt_TxBuffer(2) = 48I + int_DaliTest_CommandType
-                byt_TxBuffer(3) = 48I + int_DaliTest_AddressType
+                byt_TxBuffer(2) = 48 + int_DaliTest_CommandType
+                byt_TxBuffer(3) = 48 + int_DaliTest_AddressType
                 int_TotalChars += 2
                 int_TotalChars = AddByteToTXBuffer(int_DaliTest_ByteH, int_TotalChars)
                 int_TotalChars = AddByteToTXBuffer(int_DaliTest_ByteL, int_TotalChars)
 
-            Case &H50I 'P
-            Case &H51I 'Q
+            Case &H50 'P
+            Case &H51 'Q
         End Select
 
         ' For example, for 'A': 2 + 1 zone character + 2 + 2 = 7, so ETX goes at 7 and 8
         ' characters are sent.
-        byt_TxBuffer(int_TotalChars) = 3I ' ETX
+        byt_TxBuffer(int_TotalChars) = 3 ' ETX
         int_TotalChars += 1
 
         WriteCommandToDaliGateway = TransmitBufferToDaliGateway(int_TotalChars, _waittime)
@@ -383,11 +383,11 @@ Module mod_DaliGateway_Comm
 
         ' A command without a case here returns False.
         Select Case byt_command
-            Case &H41I 'A
+            Case &H41 'A
                 ReadFromDaliGateway = CheckACKFromDaliGateway("Zone wijzigen")
-            Case &H42I 'B
+            Case &H42 'B
                 ReadFromDaliGateway = CheckACKFromDaliGateway("Testen Zone")
-            Case &H43I 'C
+            Case &H43 'C
                 If ReadAllData() = True Then
                     MessageBox.Show("DaliGateway bijwerken succes.", "Succes")
                     ReadFromDaliGateway = True
@@ -395,7 +395,7 @@ Module mod_DaliGateway_Comm
                     ReadFromDaliGateway = False
                     ' Afgehandeld door ReadAllData()
                 End If
-            Case &H44I 'D
+            Case &H44 'D
                 If ReadAllBallasts() = True Then
                     MessageBox.Show("DaliGateway vernieuwen succes.", "Succes")
                     ReadFromDaliGateway = True
@@ -404,15 +404,15 @@ Module mod_DaliGateway_Comm
                     ' Afgehandeld door ReadAllBallasts()
                 End If
 
-            Case &H45I 'E
+            Case &H45 'E
                 ReadFromDaliGateway = CheckACKFromDaliGateway("Testen ballast")
 
-            Case &H46I 'F
+            Case &H46 'F
                 ReadFromDaliGateway = CheckACKFromDaliGateway("Koppelen ballast op zone")
-            Case &H47I 'G
+            Case &H47 'G
                 ReadFromDaliGateway = CheckACKFromDaliGateway("Ontkoppelen ballast op zone")
 
-            Case &H49I 'I
+            Case &H49 'I
                 If ReadAllData() = True Then
                     MessageBox.Show("DaliGateway uitlezen succes.", "Succes")
                     ' Only a successful 'I' enables the buttons. Its failure blanks the form like
@@ -427,16 +427,16 @@ Module mod_DaliGateway_Comm
                     ReadFromDaliGateway = False
                     ' Afgehandeld door ReadAllData()
                 End If
-            Case &H4AI 'J
+            Case &H4A 'J
                 ReadFromDaliGateway = CheckACKFromDaliGateway("Alles AAN")
 
-            Case &H4BI 'K
+            Case &H4B 'K
                 ReadFromDaliGateway = CheckACKFromDaliGateway("Alles UIT")
 
-            Case &H4CI 'L
+            Case &H4C 'L
                 ReadFromDaliGateway = CheckACKFromDaliGateway("B-Galrevia adres testen")
 
-            Case &H4DI 'M
+            Case &H4D 'M
                 If ReadAllData() = True Then
                     MessageBox.Show("DaliGateway fabrieksinstellingen geslaagd.", "Succes")
                     ReadFromDaliGateway = True
@@ -444,11 +444,11 @@ Module mod_DaliGateway_Comm
                     ReadFromDaliGateway = False
                     ' Afgehandeld door ReadAllData()
                 End If
-            Case &H4EI 'N
+            Case &H4E 'N
                 ' Answered with STX, the build (2 characters), maybe the firmware (2), ETX.
                 ReadFromDaliGateway = CheckDataFromDaliGateway("Firmware opvragen", 0)
 
-            Case &H4FI 'O
+            Case &H4F 'O
                 ' 5 characters = STX, status character, one response byte as two characters, ETX.
                 ReadFromDaliGateway = CheckDataFromDaliGateway("Lees Dali response", 5)
                 If ReadFromDaliGateway = False Then Exit Function
@@ -456,12 +456,12 @@ Module mod_DaliGateway_Comm
                 ' Status is the character minus 48. Only status '1' carries a response byte, at
                 ' positions 2 and 3.
                 int_DaliResponseStatus = byt_RxBuffer(1) - 48
-                If byt_RxBuffer(1) = &H31I Then
+                If byt_RxBuffer(1) = &H31 Then
                     ptr = 2
                     GetByteFromRXBuffer(ptr, int_DaliResponse)
                 End If
 
-            Case &H50I 'P
+            Case &H50 'P
                 ReadFromDaliGateway = CheckACKFromDaliGateway("Monitormode")
 
 
@@ -482,8 +482,8 @@ Module mod_DaliGateway_Comm
 
         'Offset to make it visible as ASCII
 
-        byt_TxBuffer(ptr) = 48I + (byt \ 16)
-        byt_TxBuffer(ptr + 1) = 48I + (byt Mod 16)
+        byt_TxBuffer(ptr) = 48 + (byt \ 16)
+        byt_TxBuffer(ptr + 1) = 48 + (byt Mod 16)
 
         Return ptr + 2
 
@@ -496,16 +496,16 @@ Module mod_DaliGateway_Comm
     Private Function AddWordToTXBuffer(ByVal _integer As Integer, ByVal ptr As Integer) As Integer
         'One integer (16 Bits) bestaat uit 4 karakters en wordt opgedeeld in 4 aansluitende ASCII karakters.
 
-        byt_TxBuffer(ptr + 2) = 48I + (_integer \ 4096)
+        byt_TxBuffer(ptr + 2) = 48 + (_integer \ 4096)
         _integer = _integer Mod 4096
 
-        byt_TxBuffer(ptr + 3) = 48I + (_integer \ 256)
+        byt_TxBuffer(ptr + 3) = 48 + (_integer \ 256)
         _integer = _integer Mod 256
 
-        byt_TxBuffer(ptr + 0) = 48I + (_integer \ 16)
+        byt_TxBuffer(ptr + 0) = 48 + (_integer \ 16)
         _integer = _integer Mod 16
 
-        byt_TxBuffer(ptr + 1) = 48I + _integer
+        byt_TxBuffer(ptr + 1) = 48 + _integer
 
         Return ptr + 4
 
@@ -527,9 +527,9 @@ Module mod_DaliGateway_Comm
                 byt = 0
             End If
 
-            byt_TxBuffer(ptr) = 48I + (byt \ 16)
+            byt_TxBuffer(ptr) = 48 + (byt \ 16)
             byt = byt Mod 16
-            byt_TxBuffer(ptr + 1) = 48I + byt
+            byt_TxBuffer(ptr + 1) = 48 + byt
 
             ptr += 2
         Next
@@ -545,9 +545,9 @@ Module mod_DaliGateway_Comm
     ''' </summary>
     Private Sub GetByteFromRXBuffer(ByRef ptr As Integer, ByRef byt As Byte)
         'One byte is relaying through 2 low-weight byte characters
-        byt = 16 * (byt_RxBuffer(ptr) And &HFI)
+        byt = 16 * (byt_RxBuffer(ptr) And &HF)
         ptr += 1
-        byt += (byt_RxBuffer(ptr) And &HFI)
+        byt += (byt_RxBuffer(ptr) And &HF)
         ptr += 1
     End Sub
 
@@ -557,13 +557,13 @@ Module mod_DaliGateway_Comm
     ''' </summary>
     Private Sub GetWordFromRXBuffer(ByRef ptr As Integer, ByRef _word As Integer)
         'One Word is relaying through 4 low-weight byte characters
-        _word = 16 * (byt_RxBuffer(ptr) And &HFI)
+        _word = 16 * (byt_RxBuffer(ptr) And &HF)
         ptr += 1
-        _word += (byt_RxBuffer(ptr) And &HFI)
+        _word += (byt_RxBuffer(ptr) And &HF)
         ptr += 1
-        _word = _word + 4096 * (byt_RxBuffer(ptr) And &HFI)
+        _word = _word + 4096 * (byt_RxBuffer(ptr) And &HF)
         ptr += 1
-        _word = _word + 256 * (byt_RxBuffer(ptr) And &HFI)
+        _word = _word + 256 * (byt_RxBuffer(ptr) And &HF)
         ptr += 1
     End Sub
 
@@ -646,43 +646,43 @@ Module mod_DaliGateway_Comm
         ' that zone.
         For ballast = 0 To 63
             GetByteFromRXBuffer(ptr, byt)
-            If (byt And &H80I) <> 0 Then
+            If (byt And &H80) <> 0 Then
                 bln_BallastExists(ballast) = True
             Else
                 bln_BallastExists(ballast) = False
             End If
 
-            If (byt And &H10I) <> 0 Then           'Ballast info
+            If (byt And &H10) <> 0 Then           'Ballast info
                 bln_BallastConn2Zone(ballast) = True
-                byt_Ballast_Zone(ballast) = CByte(byt And &HFI)
+                byt_Ballast_Zone(ballast) = CByte(byt And &HF)
             Else
-                bln_BallastConn2Zone(ballast) = &H0I
+                bln_BallastConn2Zone(ballast) = False
                 ' 0xFF marks a ballast without a zone.
-                byt_Ballast_Zone(ballast) = &HFFI
+                byt_Ballast_Zone(ballast) = &HFF
             End If
         Next
 
         For zone = 0 To 15
             GetByteFromRXBuffer(ptr, byt)
 
-            If (byt And &H80I) <> 0 Then
+            If (byt And &H80) <> 0 Then
                 bln_ZoneExists(zone) = True
             Else
                 bln_ZoneExists(zone) = False
             End If
 
-            If (byt And &H10I) <> 0 Then               'Zone EVVANEX-info
+            If (byt And &H10) <> 0 Then               'Zone EVVANEX-info
                 bln_ZoneHasEVVANEXAddr(zone) = True
-                byt_Zone_EVVANEXGroup(zone) = CByte(byt And &HFI)
+                byt_Zone_EVVANEXGroup(zone) = CByte(byt And &HF)
                 GetByteFromRXBuffer(ptr, byt)
                 byt_Zone_EVVANEXAddress(zone) = byt
             Else
                 ' The address byte is read even when the zone has no address, so every zone entry
                 ' takes exactly 2 bytes and ptr stays aligned.
                 GetByteFromRXBuffer(ptr, byt)
-                bln_ZoneHasEVVANEXAddr(zone) = &H0I
-                byt_Zone_EVVANEXGroup(zone) = &HFFI
-                byt_Zone_EVVANEXAddress(zone) = &HFFI
+                bln_ZoneHasEVVANEXAddr(zone) = False
+                byt_Zone_EVVANEXGroup(zone) = &HFF
+                byt_Zone_EVVANEXAddress(zone) = &HFF
             End If
         Next
 
@@ -708,18 +708,18 @@ Module mod_DaliGateway_Comm
         ptr = 1
         For ballast = 0 To 63
             GetByteFromRXBuffer(ptr, byt)
-            If (byt And &H80I) <> 0 Then
+            If (byt And &H80) <> 0 Then
                 bln_BallastExists(ballast) = True
             Else
                 bln_BallastExists(ballast) = False
             End If
 
-            If (byt And &H10I) <> 0 Then           'Ballast info
+            If (byt And &H10) <> 0 Then           'Ballast info
                 bln_BallastConn2Zone(ballast) = True
-                byt_Ballast_Zone(ballast) = CByte(byt And &HFI)
+                byt_Ballast_Zone(ballast) = CByte(byt And &HF)
             Else
-                bln_BallastConn2Zone(ballast) = &H0I
-                byt_Ballast_Zone(ballast) = &HFFI
+                bln_BallastConn2Zone(ballast) = False
+                byt_Ballast_Zone(ballast) = &HFF
             End If
         Next
 
