@@ -1,4 +1,4 @@
-' Jobs 2 to 12 and 14 to 16: the main window's gateway jobs against the gateway stand-in.
+' The main window's gateway commands against the gateway stand-in.
 Public Class GatewayTests
 
     ' The main window connected to the stand-in, after "Zoek nieuwe" when search is set.

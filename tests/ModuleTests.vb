@@ -1,5 +1,5 @@
-' Jobs 13 and 17 to 20: read a SyriLor address, Ballast Info, Monitor and the Dali tester
-' against the gateway stand-in.
+' Read a SyriLor address, Ballast Info, Monitor and the Dali tester against the gateway
+' stand-in.
 Public Class ModuleTests
 
     ' The main window connected to a stand-in with the given ballasts, all found.

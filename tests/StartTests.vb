@@ -1,4 +1,4 @@
-' Jobs 1, 21, 22 and 23: start, Comm. PC, Update COM poorten and About.
+' Start, Comm. PC, Update COM poorten and About.
 Public Class StartTests
 
     <Fact>
